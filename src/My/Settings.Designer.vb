@@ -469,7 +469,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("j36HC5n3TtuoetRilodicx4MEL49lAK9QlgAwaQ3OW+hhoweyu5Y4Y/BKbdV1nsrhWLH78HG1uGioo1OYiipyzZya+lRmAjd/EtGq4/AQZFXes6pLyoqfwMkEOzBVT3S")>  _
         Public Property contodb() As String
             Get
                 Return CType(Me("contodb"),String)

@@ -1,0 +1,3 @@
+Public Class Form_Scanner
+    Inherits Form
+End Class
