@@ -8,7 +8,6 @@ Public Class CLS_Connect
     Public Function connect(ByVal strconncetion As String) As Boolean
         Try
 
-            cn.ConnectionString = strconncetion
             If cn.State = ConnectionState.Open Then
                 cn.Close()
             End If
