@@ -79,10 +79,44 @@ Public Class CoreTests
         Assert.Equal("b.png", New ListItem(second.Caption, second).ToString())
     End Sub
 
+    ''' <summary>Runs the action, closing each message box it shows; returns their captions.</summary>
+    Private Shared Function CaptionsOfMessageBoxes(ByVal action As Action) As List(Of String)
+        Dim captions As New List(Of String)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(open) open.Modal).ToList()
+                                       captions.Add(box.Text)
+                                       box.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        action()
+        timer.Stop()
+        Return captions
+    End Function
+
     <Fact>
-    Public Sub EveryOperationIsPermitted()
+    Public Sub UnhandledExceptionIsLoggedAndShown()
+        Dim log As String = Path.Combine(Application.StartupPath, "Test.txt")
+        Dim before As Long = If(File.Exists(log), New FileInfo(log).Length, 0)
+        Dim shown As List(Of String) = CaptionsOfMessageBoxes(Sub() Call New cls_handerrors().GlobalUnhandledException(Nothing, New UnhandledExceptionEventArgs(New Exception("scanner unplugged"), True)))
+        Dim added As String = File.ReadAllText(log).Substring(CInt(before))
+        Assert.Contains("un handle exception===", added)
+        Assert.Contains("error discrption         :  scanner unplugged", added)
+        Assert.Single(shown)
+    End Sub
+
+    <Fact>
+    Public Sub EveryOperationIsPermittedAndARefusalIsShownInTheAppLanguage()
         For operation As Integer = 0 To 2
             Assert.True(CheckPermsions(operation, ""))
         Next
+        Try
+            Assert.Equal({"خطا الصلاحيات"}, CaptionsOfMessageBoxes(Sub() showErrorMeasssagePermssion(2)))
+            App_Defualt_Lanquage = App_English_Lanquage
+            Assert.Equal({"Error Permission"}, CaptionsOfMessageBoxes(Sub() showErrorMeasssagePermssion(5)))
+        Finally
+            App_Defualt_Lanquage = App_Arabic_Lanquage
+        End Try
     End Sub
 End Class
