@@ -81,16 +81,24 @@ Public Class Form_Scanner
     End Sub
 
     Private Sub lstImages_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstImages.SelectedIndexChanged
-        Dim item As ListItem = TryCast(lstImages.SelectedItem, ListItem)
-        picPreview.Image = If(item Is Nothing, Nothing, DirectCast(item.Value, SingleScanImage).Image)
+        Try
+            Dim item As ListItem = TryCast(lstImages.SelectedItem, ListItem)
+            picPreview.Image = If(item Is Nothing, Nothing, DirectCast(item.Value, SingleScanImage).Image)
+        Catch ex As Exception
+            Dim log As New cls_handerrors(ex)
+        End Try
     End Sub
 
     Private Sub btnRemoveImage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRemoveImage.Click
-        Dim item As ListItem = TryCast(lstImages.SelectedItem, ListItem)
-        If item Is Nothing Then Return
-        Dim index As Integer = Images.GetIndex(item.Value)
-        Images.RemoveAt(index)
-        lstImages.Items.RemoveAt(index)
+        Try
+            Dim item As ListItem = TryCast(lstImages.SelectedItem, ListItem)
+            If item Is Nothing Then Return
+            Dim index As Integer = Images.GetIndex(item.Value)
+            Images.RemoveAt(index)
+            lstImages.Items.RemoveAt(index)
+        Catch ex As Exception
+            Dim log As New cls_handerrors(ex)
+        End Try
     End Sub
 
     Private Shared Function ImageBytes(ByVal scanned As SingleScanImage) As Byte()
@@ -122,13 +130,17 @@ Public Class Form_Scanner
     End Sub
 
     Private Sub gridFiles_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles gridFiles.SelectionChanged
-        If gridFiles.CurrentRow Is Nothing Then Return
-        Dim row As DataGridViewRow = gridFiles.CurrentRow
-        SelectedFileId = CInt(row.Cells("autoId").Value)
-        SelectedFileExtension = row.Cells("exctenseions").Value.ToString()
-        txtFileName.Text = row.Cells("FileName").Value.ToString()
-        txtDescription.Text = row.Cells("Descriptions").Value.ToString()
-        txtDocNo.Text = row.Cells("doc_Id").Value.ToString()
+        Try
+            If gridFiles.CurrentRow Is Nothing Then Return
+            Dim row As DataGridViewRow = gridFiles.CurrentRow
+            SelectedFileId = CInt(row.Cells("autoId").Value)
+            SelectedFileExtension = row.Cells("exctenseions").Value.ToString()
+            txtFileName.Text = row.Cells("FileName").Value.ToString()
+            txtDescription.Text = row.Cells("Descriptions").Value.ToString()
+            txtDocNo.Text = row.Cells("doc_Id").Value.ToString()
+        Catch ex As Exception
+            Dim log As New cls_handerrors(ex)
+        End Try
     End Sub
 
     Private Sub btnUpdateFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpdateFile.Click
@@ -166,16 +178,20 @@ Public Class Form_Scanner
     End Sub
 
     Private Sub gridUsers_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles gridUsers.SelectionChanged
-        If gridUsers.CurrentRow Is Nothing Then Return
-        Dim row As DataGridViewRow = gridUsers.CurrentRow
-        SelectedUserId = CInt(row.Cells("Id").Value)
-        txtUsrName.Text = row.Cells("UsrName").Value.ToString()
-        txtUserId.Text = row.Cells("User_Id").Value.ToString()
-        txtUserPwd.Text = row.Cells("User_Pwd").Value.ToString()
-        chkAllowAdd.Checked = CBool(row.Cells("AllowAdd").Value)
-        chkAlowUpdate.Checked = CBool(row.Cells("AlowUpdate").Value)
-        chkEditImages.Checked = CBool(row.Cells("EditImages").Value)
-        chkAllowDelete.Checked = CBool(row.Cells("allowdelete").Value)
+        Try
+            If gridUsers.CurrentRow Is Nothing Then Return
+            Dim row As DataGridViewRow = gridUsers.CurrentRow
+            SelectedUserId = CInt(row.Cells("Id").Value)
+            txtUsrName.Text = row.Cells("UsrName").Value.ToString()
+            txtUserId.Text = row.Cells("User_Id").Value.ToString()
+            txtUserPwd.Text = row.Cells("User_Pwd").Value.ToString()
+            chkAllowAdd.Checked = CBool(row.Cells("AllowAdd").Value)
+            chkAlowUpdate.Checked = CBool(row.Cells("AlowUpdate").Value)
+            chkEditImages.Checked = CBool(row.Cells("EditImages").Value)
+            chkAllowDelete.Checked = CBool(row.Cells("allowdelete").Value)
+        Catch ex As Exception
+            Dim log As New cls_handerrors(ex)
+        End Try
     End Sub
 
     Private Sub btnAddUser_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddUser.Click
