@@ -108,12 +108,16 @@ Public Class Form_Scanner
         End Using
     End Function
 
+    ''' <summary>Checks the operation (0 add, 1 update, 2 delete) and tells the user when it is refused.</summary>
+    Private Shared Function Permitted(ByVal OperationId As Integer) As Boolean
+        If CheckPermsions(OperationId, "") Then Return True
+        showErrorMeasssagePermssion(OperationId)
+        Return False
+    End Function
+
     Private Sub btnSaveFiles_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveFiles.Click
         Try
-            If Not CheckPermsions(0, "") Then
-                showErrorMeasssagePermssion(0)
-                Return
-            End If
+            If Not Permitted(0) Then Return
             If Not CheckGeneralDates(txtDate.Text) Then Return
             Dim Date_Add As DateTime = GeneralGetDateMeladdy(txtDate.Text)
             Dim doc_Id As Integer = CInt(Val(txtDocNo.Text))
@@ -146,10 +150,7 @@ Public Class Form_Scanner
     Private Sub btnUpdateFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpdateFile.Click
         Try
             If SelectedFileId = 0 Then Return
-            If Not CheckPermsions(1, "") Then
-                showErrorMeasssagePermssion(1)
-                Return
-            End If
+            If Not Permitted(1) Then Return
             Dim item As ListItem = TryCast(lstImages.SelectedItem, ListItem)
             If item Is Nothing Then
                 Files.UpdateFiles2(SelectedFileExtension, txtFileName.Text, txtDescription.Text, "", "", "", "", SelectedFileId)
@@ -165,10 +166,7 @@ Public Class Form_Scanner
     Private Sub btnDeleteFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDeleteFile.Click
         Try
             If SelectedFileId = 0 Then Return
-            If Not CheckPermsions(2, "") Then
-                showErrorMeasssagePermssion(2)
-                Return
-            End If
+            If Not Permitted(2) Then Return
             Files.Delete_files(SelectedFileId)
             SelectedFileId = 0
             LoadFiles()
