@@ -30,7 +30,7 @@ Public Class CLS_Connect
 
         Try
             cmd.Connection = cn
-
+            If transactoinal Then cmd.Transaction = trans
             cmd.ExecuteNonQuery()
             bool_excute = True
         Catch ex As Exception

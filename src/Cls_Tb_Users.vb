@@ -66,7 +66,7 @@ Public Class Cls_Tb_Users
             sqlstr = sqlstr & " where Id=@Id"
             cmd.CommandText = sqlstr
 
-            cmd.Parameters.Add("@Id", SqlDbType.Int).Value = Me.Id
+            cmd.Parameters.Add("@Id", SqlDbType.Int).Value = Id
             cmd.Parameters.Add("@UsrName", SqlDbType.NVarChar).Value = UsrName
             cmd.Parameters.Add("@User_Id", SqlDbType.NVarChar).Value = User_Id
             cmd.Parameters.Add("@User_Pwd", SqlDbType.NVarChar).Value = User_Pwd

@@ -236,7 +236,7 @@ Public Class cls_Tb_Files
         cls_general.cmd.Parameters.Add("@Files", SqlDbType.Image).Value = Files
         cls_general.cmd.Parameters.Add("@FileName", SqlDbType.NVarChar).Value = FileName
         cls_general.cmd.Parameters.Add("@Descriptions", SqlDbType.NVarChar).Value = Descriptions
-        cls_general.cmd.Parameters.Add("@Update_User", SqlDbType.NVarChar).Value = Descriptions
+        cls_general.cmd.Parameters.Add("@Update_User", SqlDbType.NVarChar).Value = My.Settings.user_name
         cls_general.cmd.Parameters.Add("@Update_date", SqlDbType.DateTime).Value = Now
         cls_general.cmd.Parameters.Add("@lvl", SqlDbType.NVarChar).Value = lvl
         cls_general.cmd.Parameters.Add("@folder1", SqlDbType.NVarChar).Value = folder1
@@ -268,7 +268,7 @@ Public Class cls_Tb_Files
         cls_general.cmd.Parameters.Add("@exctenseions", SqlDbType.NVarChar).Value = exctenseions
         cls_general.cmd.Parameters.Add("@FileName", SqlDbType.NVarChar).Value = FileName
         cls_general.cmd.Parameters.Add("@Descriptions", SqlDbType.NVarChar).Value = Descriptions
-        cls_general.cmd.Parameters.Add("@Update_User", SqlDbType.NVarChar).Value = Descriptions
+        cls_general.cmd.Parameters.Add("@Update_User", SqlDbType.NVarChar).Value = My.Settings.user_name
         cls_general.cmd.Parameters.Add("@Update_date", SqlDbType.DateTime).Value = Now
         cls_general.cmd.Parameters.Add("@lvl", SqlDbType.NVarChar).Value = lvl
         cls_general.cmd.Parameters.Add("@folder1", SqlDbType.NVarChar).Value = folder1

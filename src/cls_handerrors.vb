@@ -6,19 +6,17 @@ Public Class cls_handerrors
 
     End Sub
     ''' <summary>
-    ''' Logs the current call stack, captured here, not the stack stored in ex. Frame 0 is this
-    ''' constructor and frame 1 is its caller.
+    ''' Logs the stack stored in ex: frame 0 is where it was thrown, frame 1 that method's caller.
     ''' </summary>
     Sub New(ByVal ex As Exception, Optional ByVal show_message As Boolean = True)
         Dim question As String = vbCrLf & "=======================================================================================" & vbCrLf
         ' The same separator is appended before and after the entries, so each error is bracketed
         ' in the log. WriteAllText with append True creates the file if it is missing.
         My.Computer.FileSystem.WriteAllText(Application.StartupPath & "\Test.txt", question, True)
-        Dim myStackTrace As New StackTrace(True)
+        Dim myStackTrace As New StackTrace(ex, True)
         Dim i As Integer = myStackTrace.FrameCount
 
-        ' With more than two frames only frames 0 and 1 are logged. Otherwise FrameCount - 1
-        ' frames are logged: 2 frames give one entry, 1 frame gives none.
+        ' With more than two frames only frames 0 and 1 are logged, otherwise every frame.
         If myStackTrace.FrameCount > 2 Then
             i = 0
             Do While i < 2
@@ -43,7 +41,7 @@ Public Class cls_handerrors
             Loop
         Else
             i = 0
-            Do While i < myStackTrace.FrameCount - 1
+            Do While i < myStackTrace.FrameCount
                 Dim myStackFrame As New StackFrame
                 myStackFrame = myStackTrace.GetFrame(i)
                 Dim mymethod As String = myStackFrame.GetMethod.Name
@@ -128,8 +126,8 @@ Public Class cls_handerrors
     End Property
 
     ''' <summary>
-    ''' Its signature matches an AppDomain.UnhandledException handler. It logs the handler's own
-    ''' stack, not the stack of the exception.
+    ''' Its signature matches an AppDomain.UnhandledException handler. It logs the stack of the
+    ''' exception.
     ''' </summary>
     Sub GlobalUnhandledException(ByVal sender As System.Object, ByVal args As _
 System.UnhandledExceptionEventArgs)
@@ -137,7 +135,7 @@ System.UnhandledExceptionEventArgs)
         Dim ex As Exception = CType(args.ExceptionObject, Exception)
         Dim message As String = vbCrLf & "un handle exception=======================================================================================" & vbCrLf
         My.Computer.FileSystem.WriteAllText(Application.StartupPath & "\Test.txt", message, True)
-        Dim StackTrace As New StackTrace(True)
+        Dim StackTrace As New StackTrace(ex, True)
         Dim index As Integer = StackTrace.FrameCount
 
         If StackTrace.FrameCount > 2 Then
@@ -160,7 +158,7 @@ System.UnhandledExceptionEventArgs)
             Loop
         Else
             index = 0
-            Do While index < StackTrace.FrameCount - 1
+            Do While index < StackTrace.FrameCount
                 Dim myStackFrame As New StackFrame
                 myStackFrame = StackTrace.GetFrame(index)
                 Dim mymethod As String = myStackFrame.GetMethod.Name

@@ -57,14 +57,31 @@ Public Class CoreTests
         Assert.Throws(Of FormatException)(Function() DecryptConnection("not base64!"))
     End Sub
 
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Shared Sub ScannerFails()
+        Throw New InvalidOperationException("disk full on scanner")
+    End Sub
+
     <Fact>
-    Public Sub ErrorIsAppendedToTheLogBesideTheProgram()
+    Public Sub ErrorIsAppendedToTheLogWhereItWasThrown()
         Dim log As String = Path.Combine(Application.StartupPath, "Test.txt")
         Dim before As Long = If(File.Exists(log), New FileInfo(log).Length, 0)
-        Dim entry As New cls_handerrors(New InvalidOperationException("disk full on scanner"), False)
+        Try
+            ScannerFails()
+        Catch ex As Exception
+            Dim entry As New cls_handerrors(ex, False)
+        End Try
         Dim added As String = File.ReadAllText(log).Substring(CInt(before))
         Assert.Contains("error discrption         :  disk full on scanner", added)
-        Assert.Contains("error method             :  ErrorIsAppendedToTheLogBesideTheProgram", added)
+        Assert.Contains("error method             :  ScannerFails", added)
+        Assert.DoesNotContain(".ctor", added)
+        before = New FileInfo(log).Length
+        Try
+            Throw New InvalidOperationException("lid open")
+        Catch ex As Exception
+            Dim entry As New cls_handerrors(ex, False)
+        End Try
+        Assert.Contains("error method             :  ErrorIsAppendedToTheLogWhereItWasThrown", File.ReadAllText(log).Substring(CInt(before)))
     End Sub
 
     <Fact>
@@ -80,7 +97,7 @@ Public Class CoreTests
     End Sub
 
     ''' <summary>Runs the action, closing each message box it shows; returns their captions.</summary>
-    Private Shared Function CaptionsOfMessageBoxes(ByVal action As Action) As List(Of String)
+    Friend Shared Function CaptionsOfMessageBoxes(ByVal action As Action) As List(Of String)
         Dim captions As New List(Of String)
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
@@ -99,10 +116,17 @@ Public Class CoreTests
     Public Sub UnhandledExceptionIsLoggedAndShown()
         Dim log As String = Path.Combine(Application.StartupPath, "Test.txt")
         Dim before As Long = If(File.Exists(log), New FileInfo(log).Length, 0)
-        Dim shown As List(Of String) = CaptionsOfMessageBoxes(Sub() Call New cls_handerrors().GlobalUnhandledException(Nothing, New UnhandledExceptionEventArgs(New Exception("scanner unplugged"), True)))
+        Dim thrown As Exception = Nothing
+        Try
+            ScannerFails()
+        Catch ex As Exception
+            thrown = ex
+        End Try
+        Dim shown As List(Of String) = CaptionsOfMessageBoxes(Sub() Call New cls_handerrors().GlobalUnhandledException(Nothing, New UnhandledExceptionEventArgs(thrown, True)))
         Dim added As String = File.ReadAllText(log).Substring(CInt(before))
         Assert.Contains("un handle exception===", added)
-        Assert.Contains("error discrption         :  scanner unplugged", added)
+        Assert.Contains("error discrption         :  disk full on scanner", added)
+        Assert.Contains("error method             :  ScannerFails", added)
         Assert.Single(shown)
     End Sub
 

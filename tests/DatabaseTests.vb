@@ -72,17 +72,18 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub UserIsEditedByItsIdProperty()
+    Public Sub UserIsEditedByTheIdItIsGiven()
         Dim id As Integer = SaveUser("edited")
-        Users.Id = id
+        Users.Id = SaveUser("untouched")
         Users.UsrName = "Renamed"
         Users.User_Id = "edited2"
         Users.User_Pwd = "other"
-        Assert.True(Users.update(0))
+        Assert.True(Users.update(id))
         Assert.True(Users.Update_users(id, False, True, False, True))
         Dim row As DataRow = Query("SELECT * FROM Tb_Users WHERE Id = @p0", id).Rows(0)
         Assert.Equal({"Renamed", "edited2", "other", False, True, False, True},
                      {row("UsrName"), row("User_Id"), row("User_Pwd"), row("AllowAdd"), row("AlowUpdate"), row("EditImages"), row("allowdelete")})
+        Assert.Equal("User untouched", Query("SELECT UsrName FROM Tb_Users WHERE User_Id = @p0", "untouched").Rows(0)(0))
     End Sub
 
     <Fact>
@@ -128,10 +129,11 @@ Public Class DatabaseTests
         Assert.True(Files.UpdateFiles(".jpg", image, "renamed", "new scan", "5", "a", "b", "c", autoId))
         Dim row As DataRow = Query("SELECT * FROM Tb_Files WHERE autoId = @p0", autoId).Rows(0)
         Assert.Equal(image, DirectCast(row("Files"), Byte()))
-        Assert.Equal({".jpg", "renamed", "new scan", "5", "c"}, {row("exctenseions"), row("FileName"), row("Descriptions"), row("lvl"), row("folder3")})
+        Dim user As String = Global.Scanner.My.MySettings.Default.user_name
+        Assert.Equal({".jpg", "renamed", "new scan", "5", "c", user}, {row("exctenseions"), row("FileName"), row("Descriptions"), row("lvl"), row("folder3"), row("Update_User")})
         Assert.True(Files.UpdateFiles2(".tif", "again", "text only", "6", "x", "y", "z", autoId))
         row = Query("SELECT * FROM Tb_Files WHERE autoId = @p0", autoId).Rows(0)
-        Assert.Equal({".tif", "again", "text only", "z"}, {row("exctenseions"), row("FileName"), row("Descriptions"), row("folder3")})
+        Assert.Equal({".tif", "again", "text only", "z", user}, {row("exctenseions"), row("FileName"), row("Descriptions"), row("folder3"), row("Update_User")})
         Assert.Equal(image, DirectCast(row("Files"), Byte()))
     End Sub
 
@@ -153,15 +155,17 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub RolledBackTransactionLeavesNoRow()
+    Public Sub TransactionalCommandRunsInTheTransactionAndIsRolledBack()
+        Dim insert As New SqlCommand("INSERT INTO Tb_Users (User_Id) VALUES (@login)")
+        insert.Parameters.AddWithValue("@login", "rolled-back")
+        Dim done As Boolean
         connection.begin_transaction()
         Try
-            cls_general.cmd.Transaction = CLS_Connect.trans
-            SaveUser("rolled-back", False)
+            Assert.Empty(CoreTests.CaptionsOfMessageBoxes(Sub() done = connection.bool_excute(insert, True)))
         Finally
             CLS_Connect.trans.Rollback()
-            cls_general.cmd.Transaction = Nothing
         End Try
+        Assert.True(done)
         Assert.Equal(0, Query("SELECT * FROM Tb_Users WHERE User_Id = @p0", "rolled-back").Rows.Count)
     End Sub
 
