@@ -33,10 +33,7 @@ Public Class Cls_BaseLoaders
 
 
     Private _MedicaPlucLanguage As Integer
-    ''' <summary>
-    ''' Public name differs from its backing field; callers bind to this spelling.
-    ''' </summary>
-    Public Property MedicaPlucLanguageuage() As Integer
+    Public Property MedicaPlucLanguage() As Integer
         Get
             Return _MedicaPlucLanguage
         End Get
