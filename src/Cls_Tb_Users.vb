@@ -117,10 +117,10 @@ Public Class Cls_Tb_Users
 
             Update_password = cls_excute.bool_excute(cmd, False)
         End Function
-        Public Function InsertInto_Tb_Setting(users_add_Groups As Integer, ImageStamp As Integer, imageStamp_Path As String,
-                                              imageStamp_PX As Integer, imageStamp_PY As Integer,
-                                              watermark As Integer, watermarktext As String,
-                                              watermark_PX As Integer, watermark_PY As Integer, imageStamp_Width As Integer, imageStamp_hight As Integer) As Boolean
+        Public Function Update_Tb_Setting(users_add_Groups As Integer, ImageStamp As Integer, imageStamp_Path As String,
+                                          imageStamp_PX As Integer, imageStamp_PY As Integer,
+                                          watermark As Integer, watermarktext As String,
+                                          watermark_PX As Integer, watermark_PY As Integer, imageStamp_Width As Integer, imageStamp_hight As Integer) As Boolean
 
             cmd.Parameters.Clear()
             Dim sqlstr As String = ""
@@ -151,7 +151,7 @@ Public Class Cls_Tb_Users
             cmd.Parameters.Add("@imageStamp_hight", SqlDbType.Int).Value = imageStamp_hight
 
             cmd.CommandText = sqlstr
-            InsertInto_Tb_Setting = cls_excute.bool_excute(cmd, False)
+            Update_Tb_Setting = cls_excute.bool_excute(cmd, False)
 
 
         End Function

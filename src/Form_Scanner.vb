@@ -235,10 +235,10 @@ Public Class Form_Scanner
 
     Private Sub btnSaveSettings_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveSettings.Click
         Try
-            Users.InsertInto_Tb_Setting(CInt(Val(txtUsersAddGroups.Text)), CInt(Val(txtImageStamp.Text)), txtImageStampPath.Text,
-                                        CInt(Val(txtImageStampPX.Text)), CInt(Val(txtImageStampPY.Text)),
-                                        CInt(Val(txtWatermark.Text)), txtWatermarkText.Text,
-                                        CInt(Val(txtWatermarkPX.Text)), CInt(Val(txtWatermarkPY.Text)), CInt(Val(txtImageStampWidth.Text)), CInt(Val(txtImageStampHight.Text)))
+            Users.Update_Tb_Setting(CInt(Val(txtUsersAddGroups.Text)), CInt(Val(txtImageStamp.Text)), txtImageStampPath.Text,
+                                    CInt(Val(txtImageStampPX.Text)), CInt(Val(txtImageStampPY.Text)),
+                                    CInt(Val(txtWatermark.Text)), txtWatermarkText.Text,
+                                    CInt(Val(txtWatermarkPX.Text)), CInt(Val(txtWatermarkPY.Text)), CInt(Val(txtImageStampWidth.Text)), CInt(Val(txtImageStampHight.Text)))
             LoadSettings()
         Catch ex As Exception
             Dim log As New cls_handerrors(ex)

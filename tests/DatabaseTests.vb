@@ -4,7 +4,7 @@ Imports System.Drawing.Imaging
 Imports System.IO
 
 ''' <summary>
-''' The data jobs through cls_Tb_Files, Cls_Tb_Users.cls_Tb_Users and CLS_Connect, against the
+''' The data operations through cls_Tb_Files, Cls_Tb_Users.cls_Tb_Users and CLS_Connect, against the
 ''' SQL Server stand-in that run.sh starts on a fresh database, reached through the program's
 ''' own encrypted contodb setting.
 ''' </summary>
@@ -97,7 +97,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub StampAndWatermarkSettingsAreSaved()
-        Assert.True(Users.InsertInto_Tb_Setting(2, 1, "/stamps/seal.png", 10, 20, 1, "CONFIDENTIAL", 30, 40, 50, 60))
+        Assert.True(Users.Update_Tb_Setting(2, 1, "/stamps/seal.png", 10, 20, 1, "CONFIDENTIAL", 30, 40, 50, 60))
         Dim row As DataRow = Query("SELECT * FROM Tb_Setting").Rows(0)
         Assert.Equal({2, 1, "/stamps/seal.png", 10, 20, 1, "CONFIDENTIAL", 30, 40, 50, 60},
                      {row("users_add_Groups"), row("ImageStamp"), row("imageStamp_Path"), row("imageStamp_PX"), row("imageStamp_PY"), row("watermark"),
