@@ -9,10 +9,10 @@ Public Class cls_handerrors
     ''' Logs the stack stored in ex: frame 0 is where it was thrown, frame 1 that method's caller.
     ''' </summary>
     Sub New(ByVal ex As Exception, Optional ByVal show_message As Boolean = True)
-        Dim question As String = vbCrLf & "=======================================================================================" & vbCrLf
+        Dim separator As String = vbCrLf & "=======================================================================================" & vbCrLf
         ' The same separator is appended before and after the entries, so each error is bracketed
         ' in the log. WriteAllText with append True creates the file if it is missing.
-        My.Computer.FileSystem.WriteAllText(Application.StartupPath & "\Test.txt", question, True)
+        My.Computer.FileSystem.WriteAllText(Application.StartupPath & "\Test.txt", separator, True)
         Dim myStackTrace As New StackTrace(ex, True)
         Dim i As Integer = myStackTrace.FrameCount
 
@@ -20,15 +20,14 @@ Public Class cls_handerrors
         If myStackTrace.FrameCount > 2 Then
             i = 0
             Do While i < 2
-                Dim myStackFrame As New StackFrame
-                myStackFrame = myStackTrace.GetFrame(i)
+                Dim myStackFrame As StackFrame = myStackTrace.GetFrame(i)
                 Dim mymethod As String = myStackFrame.GetMethod.Name
                 Dim mycolumn As String = myStackFrame.GetFileColumnNumber.ToString
                 Dim myfilename As String = myStackFrame.GetMethod.DeclaringType.Name
                 ' Line and column are 0 when the frame has no source information.
                 Dim myline As String = myStackFrame.GetFileLineNumber
-                ' read() takes its values from these properties, so all of them must be set before
-                ' it is called.
+                ' write_entry() takes its values from these properties, so all of them must be set
+                ' before it is called.
                 disper = ex.Message
                 columnper = mycolumn
                 lineper = myline
@@ -36,14 +35,13 @@ Public Class cls_handerrors
                 methodper = mymethod
                 ' The Object setter stores the time as text in a String field.
                 numberper = Now()
-                read()
+                write_entry()
                 i = i + 1
             Loop
         Else
             i = 0
             Do While i < myStackTrace.FrameCount
-                Dim myStackFrame As New StackFrame
-                myStackFrame = myStackTrace.GetFrame(i)
+                Dim myStackFrame As StackFrame = myStackTrace.GetFrame(i)
                 Dim mymethod As String = myStackFrame.GetMethod.Name
                 Dim mycolumn As String = myStackFrame.GetFileColumnNumber.ToString
                 Dim myfilename As String = myStackFrame.GetMethod.DeclaringType.Name
@@ -54,12 +52,12 @@ Public Class cls_handerrors
                 filenameper = myfilename
                 methodper = mymethod
                 numberper = Now()
-                read()
+                write_entry()
                 i = i + 1
             Loop
         End If
 
-        My.Computer.FileSystem.WriteAllText(Application.StartupPath & "\Test.txt", question, True)
+        My.Computer.FileSystem.WriteAllText(Application.StartupPath & "\Test.txt", separator, True)
         ' Pass False to log without showing a message box.
         If show_message = True Then
             MsgBox(ex.Message)
@@ -135,14 +133,13 @@ System.UnhandledExceptionEventArgs)
         Dim ex As Exception = CType(args.ExceptionObject, Exception)
         Dim message As String = vbCrLf & "un handle exception=======================================================================================" & vbCrLf
         My.Computer.FileSystem.WriteAllText(Application.StartupPath & "\Test.txt", message, True)
-        Dim StackTrace As New StackTrace(ex, True)
-        Dim index As Integer = StackTrace.FrameCount
+        Dim myStackTrace As New StackTrace(ex, True)
+        Dim index As Integer = myStackTrace.FrameCount
 
-        If StackTrace.FrameCount > 2 Then
+        If myStackTrace.FrameCount > 2 Then
             index = 0
             Do While index < 2
-                Dim myStackFrame As New StackFrame
-                myStackFrame = StackTrace.GetFrame(index)
+                Dim myStackFrame As StackFrame = myStackTrace.GetFrame(index)
                 Dim mymethod As String = myStackFrame.GetMethod.Name
                 Dim mycolumn As String = myStackFrame.GetFileColumnNumber.ToString
                 Dim myfilename As String = myStackFrame.GetMethod.DeclaringType.Name
@@ -153,14 +150,13 @@ System.UnhandledExceptionEventArgs)
                 filenameper = myfilename
                 methodper = mymethod
                 numberper = Now()
-                read()
+                write_entry()
                 index = index + 1
             Loop
         Else
             index = 0
-            Do While index < StackTrace.FrameCount
-                Dim myStackFrame As New StackFrame
-                myStackFrame = StackTrace.GetFrame(index)
+            Do While index < myStackTrace.FrameCount
+                Dim myStackFrame As StackFrame = myStackTrace.GetFrame(index)
                 Dim mymethod As String = myStackFrame.GetMethod.Name
                 Dim mycolumn As String = myStackFrame.GetFileColumnNumber.ToString
                 Dim myfilename As String = myStackFrame.GetMethod.DeclaringType.Name
@@ -171,7 +167,7 @@ System.UnhandledExceptionEventArgs)
                 filenameper = myfilename
                 methodper = mymethod
                 numberper = Now()
-                read()
+                write_entry()
                 index = index + 1
             Loop
         End If
@@ -183,7 +179,7 @@ System.UnhandledExceptionEventArgs)
     ''' Appends one entry built from the current property values. The date is taken again from Now
     ''' at the time of writing.
     ''' </summary>
-    Sub read()
+    Sub write_entry()
         Dim things As String
 
         things = vbCrLf & "errro date               :  " & Now.Date & vbCrLf & "error discrption         :  " & disper & vbCrLf & "error time               :  " & _
