@@ -54,7 +54,6 @@ Public Class CLS_Connect
     End Sub
     Public Function dataReaderExcute(ByVal cmd As SqlCommand) As SqlDataReader
         cmd.Connection = cn
-        cmd.Connection = cn
         Dim ds As SqlDataReader
         ds = cmd.ExecuteReader(CommandBehavior.SingleRow)
         dataReaderExcute = ds

@@ -74,15 +74,13 @@ Public Module Mod_Dates
     ''' parts, fewer than three parts or an invalid Hijri date throw.
     ''' </summary>
     Public Function Tranfer_From_Higri_to_Germanin(ByVal dt_Hijri As String) As Date
-        Dim dt As String = ""
-        dt = dt_Hijri
-        Dim dt_split() As String = dt.Split("/")
+        Dim dt_split() As String = dt_Hijri.Split("/")
         Dim dt_Higri As Date
         dt_Higri = New Date(dt_split(2), dt_split(1), dt_split(0), New UmAlQuraCalendar)
-        Dim DayGerminStr As Integer = Greg.GetDayOfMonth(dt_Higri).ToString
-        Dim MonthGerminStr As Integer = Greg.GetMonth(dt_Higri).ToString
-        Dim YearGerminStr As Integer = Greg.GetYear(dt_Higri).ToString
-        Dim gerdate As New Date(YearGerminStr, MonthGerminStr, DayGerminStr)
+        Dim DayGermin As Integer = Greg.GetDayOfMonth(dt_Higri)
+        Dim MonthGermin As Integer = Greg.GetMonth(dt_Higri)
+        Dim YearGermin As Integer = Greg.GetYear(dt_Higri)
+        Dim gerdate As New Date(YearGermin, MonthGermin, DayGermin)
         Return gerdate
     End Function
 
@@ -91,9 +89,7 @@ Public Module Mod_Dates
     ''' UmAlQuraCalendar's supported range throws.
     ''' </summary>
     Public Function Transfer_From_Germanin_ToHigri(ByVal dt_German As String) As String
-        Dim dt As String
-        dt = dt_German
-        Dim dt_split() As String = dt.Split("/")
+        Dim dt_split() As String = dt_German.Split("/")
         Dim dt_Germanin As Date
         dt_Germanin = New Date(dt_split(2), dt_split(1), dt_split(0), New GregorianCalendar)
         Dim DayHigriStr As String = UMGura.GetDayOfMonth(dt_Germanin).ToString
@@ -137,9 +133,7 @@ Public Module Mod_Dates
     ''' </summary>
     Public Function Check_Higri(ByVal dt_Hijri As String) As Boolean
         Try
-            Dim dt As String = ""
-            dt = dt_Hijri
-            Dim dt_split() As String = dt.Split("/")
+            Dim dt_split() As String = dt_Hijri.Split("/")
             Dim dt_Higri As Date
             dt_Higri = New Date(dt_split(2), dt_split(1), dt_split(0), New UmAlQuraCalendar)
             Dim DayGerminStr As String = Greg.GetDayOfMonth(dt_Higri).ToString
@@ -157,9 +151,7 @@ Public Module Mod_Dates
     ''' </summary>
     Private Function check_Germanin(ByVal dt_German As String) As Boolean
         Try
-            Dim dt As String
-            dt = dt_German
-            Dim dt_split() As String = dt.Split("/")
+            Dim dt_split() As String = dt_German.Split("/")
             Dim dt_Germanin As Date
             dt_Germanin = New Date(dt_split(2), dt_split(1), dt_split(0), New GregorianCalendar)
             Dim DayHigriStr As String = UMGura.GetDayOfMonth(dt_Germanin).ToString
