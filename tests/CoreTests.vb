@@ -3,7 +3,7 @@ Imports System.IO
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>The jobs that need no database: dates, the connection string, the error log, the image list.</summary>
+''' <summary>What needs no database: dates, the connection string, the error log, the image list.</summary>
 Public Class CoreTests
     <Fact>
     Public Sub GregorianDateGoesToHijriAndBack()

@@ -3,8 +3,8 @@ Imports System.Drawing.Imaging
 Imports System.IO
 
 ''' <summary>
-''' The jobs through Form_Scanner as the program opens it, under Xvfb, against the SQL Server
-''' stand-in; what each action changed is read back from the form's own grids.
+''' The user's actions through Form_Scanner as the program opens it, under Xvfb, against the SQL
+''' Server stand-in; what each action changed is read back from the form's own grids.
 ''' </summary>
 Public Class FormTests
     Implements IDisposable
